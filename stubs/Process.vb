@@ -23,10 +23,12 @@ Friend Class Process
     Public Shared Function GetProcessesByName(ByVal processName As String) As Process()
         Dim found As New List(Of Process)
         For Each folder As String In IO.Directory.GetDirectories("/proc")
+            Dim id As String = IO.Path.GetFileName(folder)
+            If Not id.All(AddressOf Char.IsDigit) Then Continue For
             Try
-                Dim process As New Process(IO.Path.GetFileName(folder))
+                Dim process As New Process(id)
                 If process.ProcessName = processName Then found.Add(process)
-            Catch ' not a process, or one that has ended
+            Catch ' a process that has ended
             End Try
         Next
         Return found.ToArray()

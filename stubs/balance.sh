@@ -14,7 +14,7 @@ socat PTY,link="$port",rawer PTY,link="$side",rawer & socat=$!
 until [ -e "$port" ] && [ -e "$side" ]; do sleep 0.1; done
 exec 3<>"$side"
 echo 'ST,+00000.00  g' > "$side.weight"
-cat <&3 | while IFS= read -r -d $'\r' command; do
+cat <&3 2>/dev/null | while IFS= read -r -d $'\r' command; do
   if [ "${command#$'\n'}" = Q ] && [ "$(stty -F "$port" speed)" = "$baud" ]; then
     printf '%s\r\n' "$(cat "$side.weight")" >&3
   fi
