@@ -80,9 +80,8 @@ Public Class JobsTests
                     form.Command1.PerformClick()
                     Dim target As New Target
                     Pause(1.1)
-                    ' Mono's SendKeys types no "+" ("{+}"), so this line has a minus sign.
-                    balance.Send("ST,-00012.50  g")
-                    Assert.Equal("ST{ENTER}-00012.50{ENTER}{ENTER}g{ENTER}", target.Expect("ST{ENTER}-00012.50{ENTER}{ENTER}g{ENTER}"))
+                    balance.Send("ST,+00012.50  g")
+                    Assert.Equal("ST{ENTER}+00012.50{ENTER}{ENTER}g{ENTER}", target.Expect("ST{ENTER}+00012.50{ENTER}{ENTER}g{ENTER}"))
                 End Using
             End Sub)
     End Sub
@@ -145,6 +144,21 @@ Public Class JobsTests
                     Settings.Reload()
                     Assert.Equal({2, 2, 0}, {Settings.BaudRate, Settings.Parity, Settings.Length})
                 End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SetFieldsKeepOneCharacterAndTheIntervalIsNormalisedOnLeaving()
+        Run(Sub()
+                Dim form As Form1 = Open()
+                For Each field As String() In {({"ab", "a", "0,5", "0.5"}), ({"", " ", "0.001", "0"})}
+                    form.Text_Set1.Focus()
+                    form.Text_Set1.Text = field(0)
+                    form.Text2.Focus()
+                    form.Text2.Text = field(2)
+                    form.Text_Set2.Focus()
+                    Assert.Equal({field(1), field(3)}, {form.Text_Set1.Text, form.Text2.Text})
+                Next
             End Sub)
     End Sub
 
