@@ -25,9 +25,10 @@ Friend Module WmiService
             Array.Sort(paths)
             For Each path As String In paths
                 Dim name As String = IO.Path.GetFileName(path)
+                If Not Text.RegularExpressions.Regex.IsMatch(name, "^COM[0-9]+$") Then Continue For
                 Dim target(4095) As Byte
                 Dim length As Integer = readlink(path, target, New IntPtr(target.Length)).ToInt32()
-                If Not Text.RegularExpressions.Regex.IsMatch(name, "^COM[0-9]+$") OrElse length <= 0 Then Continue For
+                If length <= 0 Then Continue For
                 Dim fd As Integer = open(path, O_NOCTTY_NONBLOCK)
                 If fd < 0 Then Continue For
                 If isatty(fd) = 1 Then ports.Add(New Entity(Text.Encoding.UTF8.GetString(target, 0, length) & " (" & name & ")"))

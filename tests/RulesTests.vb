@@ -3,7 +3,7 @@
 Public Class RulesTests
 
     ' Starts Form1 on a bare line to COM4, with the settings made by setup and no interval.
-    Private Shared Function Started(ByVal wire As Wire, Optional ByVal setup As Action(Of RsKey.My.MySettings) = Nothing) As Form1
+    Private Shared Function Started(Optional ByVal setup As Action(Of RsKey.My.MySettings) = Nothing) As Form1
         Dim form As Form1 = Open(Sub(s)
                                      s.Port = "COM4"
                                      s.Interval = "0"
@@ -28,7 +28,7 @@ Public Class RulesTests
     Public Sub TypesSeparatorsAndCellMovesSplitALine()
         Run(Sub()
                 Using wire As New Wire("COM4")
-                    Dim form As Form1 = Started(wire)
+                    Dim form As Form1 = Started()
                     Assert.Equal("ST,+00012.50  g{ENTER}", Queued(form, wire, "ST,+00012.50  g"))
                     form.Check_Comma.Checked = True
                     Assert.Equal("ST{ENTER}+00012.50{ENTER}{ENTER}g{ENTER}", Queued(form, wire, "ST,+00012.50  g"))
@@ -54,7 +54,7 @@ Public Class RulesTests
     Public Sub DecimalCommaReplacesThePointAndKeepsACommaBetweenDigits()
         Run(Sub()
                 Using wire As New Wire("COM4")
-                    Dim form As Form1 = Started(wire, Sub(s)
+                    Dim form As Form1 = Started(Sub(s)
                                                           s.Comma = 1
                                                           s.DeciamPoint = True
                                                       End Sub)
@@ -69,7 +69,7 @@ Public Class RulesTests
     Public Sub ItemsPerLineEndTheRowWithDateAndSeqNo()
         Run(Sub()
                 Using wire As New Wire("COM4")
-                    Dim form As Form1 = Started(wire, Sub(s)
+                    Dim form As Form1 = Started(Sub(s)
                                                           s.Line = 2
                                                           s.Type = 1
                                                           s.Date_SP = 1
@@ -87,7 +87,7 @@ Public Class RulesTests
     Public Sub IntervalDropsLinesThatComeSooner()
         Run(Sub()
                 Using wire As New Wire("COM4")
-                    Dim form As Form1 = Started(wire, Sub(s) s.Interval = "1")
+                    Dim form As Form1 = Started(Sub(s) s.Interval = "1")
                     wire.Send("1" & vbCrLf)
                     Pause(0.2)
                     wire.Send("2" & vbCrLf)
@@ -103,7 +103,7 @@ Public Class RulesTests
     Public Sub CheckAndBlanksAnotherMakersLine()
         Run(Sub()
                 Using wire As New Wire("COM4")
-                    Dim form As Form1 = Started(wire)
+                    Dim form As Form1 = Started()
                     Assert.Equal("{ENTER}", Queued(form, wire, "S     100.0 g"))
                     Assert.Equal("{ENTER}", Queued(form, wire, "     100.0 g  "))
                     Assert.Equal("ST,+00100.0 g{ENTER}", Queued(form, wire, "ST,+00100.0 g"))
@@ -115,7 +115,7 @@ Public Class RulesTests
     Public Sub ALongLineWithNoCrIsATerminatorErrorAndSixInASecondStopTyping()
         Run(Sub()
                 Using wire As New Wire("COM4")
-                    Dim form As Form1 = Started(wire)
+                    Dim form As Form1 = Started()
                     wire.Send(New String("x"c, 300))
                     Pause(0.2)
                     wire.Send("dropped" & vbCrLf)
@@ -135,7 +135,7 @@ Public Class RulesTests
     Public Sub OverAThousandPendingItemsCloseThePort()
         Run(Sub()
                 Using wire As New Wire("COM4")
-                    Dim form As Form1 = Started(wire, Sub(s) s.Comma = 1)
+                    Dim form As Form1 = Started(Sub(s) s.Comma = 1)
                     wire.Send(String.Join(",", Enumerable.Repeat("1", 600)) & vbCrLf)
                     Assert.True(WaitFor(Function() form.List1.Items.Count > 1000))
                     form.Timer1.Enabled = True
