@@ -1,34 +1,49 @@
 ' Stand-in for SendKeys.Send, compiled into RsKey only where the OS is not Windows. Mono's SendKeys
-' types a character that needs Shift (":", "+", "%", "(") as its key without Shift, as nothing, or
-' fails on it. Here each such character is typed as Shift and its key on the US keyboard, which
-' Mono assumes, and the rest is handed on to Mono's SendKeys. A class of the root namespace, it is
-' found before System.Windows.Forms.SendKeys, so Form1 calls it unchanged.
+' types only into the program's own active window, and queues its keys inside the program, so that
+' a later call's keys can come before an earlier one's. Here each call's keys are handed to the X
+' server with xdotool (Debian's package), so that they go to whichever window has the input focus,
+' of any program, as on Windows: a named key in braces ("{ENTER}", "{TAB}", "{RIGHT}", "{DOWN}") as
+' that key, a character in braces ("{+}") and every other character as itself. Send returns once
+' its keys are sent. A class of the root namespace, it is found before
+' System.Windows.Forms.SendKeys, so Form1 calls it unchanged.
 Friend Class SendKeys
 
-    Private Const Shifted As String = "~!@#$%^&*()_+{}|:""<>?"
-    Private Const Unshifted As String = "`1234567890-=[]\;',./"
-
     Public Shared Sub Send(ByVal keys As String)
-        Dim typed As New System.Text.StringBuilder
+        Dim text As New System.Text.StringBuilder
         Dim i As Integer = 0
         While i < keys.Length
-            Dim literal As Char = keys(i)
-            Dim length As Integer = 1
-            If literal = "{"c Then
-                ' "{+}" is the character itself; "{ENTER}" is a key, handed on as it is.
-                length = keys.IndexOf("}"c, i + 2) - i + 1
-                If length = 3 Then literal = keys(i + 1) Else literal = Nothing
-            ElseIf "+^%~()".IndexOf(literal) >= 0 Then
-                literal = Nothing
-            End If
-            If literal <> Nothing AndAlso Shifted.IndexOf(literal) >= 0 Then
-                typed.Append("+" & Unshifted(Shifted.IndexOf(literal)))
+            Dim last As Integer = i
+            If keys(i) = "{"c Then last = keys.IndexOf("}"c, i + 2)
+            If last < 0 Then Throw New ArgumentException("A brace is not closed: " & keys)
+            If last - i > 2 Then
+                TypeText(text)
+                Dim name As String = StrConv(keys.Substring(i + 1, last - i - 1), VbStrConv.ProperCase)
+                Xdotool("key " & name.Replace("Enter", "Return"), "")
             Else
-                typed.Append(keys, i, length)
+                ' The character itself, or the one between the braces.
+                text.Append(keys((i + last) \ 2))
             End If
-            i += length
+            i = last + 1
         End While
-        System.Windows.Forms.SendKeys.Send(typed.ToString())
+        TypeText(text)
+    End Sub
+
+    ' Types the characters gathered so far, and clears them.
+    Private Shared Sub TypeText(ByVal text As System.Text.StringBuilder)
+        If text.Length > 0 Then Xdotool("type --file -", text.ToString())
+        text.Length = 0
+    End Sub
+
+    ' Runs xdotool with the arguments and the input, until it ends.
+    Private Shared Sub Xdotool(ByVal arguments As String, ByVal input As String)
+        Dim info As New Diagnostics.ProcessStartInfo("xdotool", arguments)
+        info.UseShellExecute = False
+        info.RedirectStandardInput = True
+        Using xdotool As Diagnostics.Process = Diagnostics.Process.Start(info)
+            xdotool.StandardInput.Write(input)
+            xdotool.StandardInput.Close()
+            xdotool.WaitForExit()
+        End Using
     End Sub
 
 End Class

@@ -117,44 +117,6 @@ Friend Module Program
 
 End Module
 
-' Stands in for the other application: an active window that records the keys typed into it.
-Friend Class Target
-    Inherits Form
-
-    Friend ReadOnly Typed As New System.Text.StringBuilder
-    Private WithEvents Box As New TextBox With {.Multiline = True, .AcceptsTab = True, .AcceptsReturn = True, .Dock = DockStyle.Fill}
-
-    Friend Sub New()
-        Text = "Target"
-        Controls.Add(Box)
-        Show()
-        Pause(0.3)
-        Shell("xdotool search --name '^Target$' windowfocus --sync")
-        Pause(0.3)
-    End Sub
-
-    Private Sub Box_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Box.KeyDown
-        Select Case e.KeyCode
-            Case Keys.Enter, Keys.Tab, Keys.Right, Keys.Down
-                Typed.Append("{" & e.KeyCode.ToString().ToUpper().Replace("RETURN", "ENTER") & "}")
-        End Select
-    End Sub
-
-    Private Sub Box_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles Box.KeyPress
-        If Not Char.IsControl(e.KeyChar) Then Typed.Append(e.KeyChar)
-    End Sub
-
-    ' Waits until the text is typed, and returns what was.
-    Friend Function Expect(ByVal keys As String) As String
-        WaitFor(Function() Typed.Length >= keys.Length, 10)
-        Pause(0.3)
-        Dim result As String = Typed.ToString()
-        Typed.Length = 0
-        Return result
-    End Function
-
-End Class
-
 ' The stand-in balance of stubs/, started in the working folder as COMn at a baud rate.
 Friend Class Balance
     Implements IDisposable

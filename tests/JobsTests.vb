@@ -70,18 +70,22 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub StartTypesEachItemOfALineFromTheBalanceIntoTheActiveWindow()
+    Public Sub StartTypesEachItemOfALineFromTheBalanceIntoTheFocusedWindow()
         Run(Sub()
-                Using balance As New Balance("COM3", 2400)
+                Using balance As New Balance("COM3", 2400),
+                      xterm As Diagnostics.Process = Diagnostics.Process.Start("xterm", "-T Typed -e sh -c 'cat > typed.txt'")
                     Dim form As Form1 = Open(Sub(s)
                                                  s.Port = "COM3"
                                                  s.Comma = 1
                                              End Sub)
                     form.Command1.PerformClick()
-                    Dim target As New Target
+                    ' Another program's window, given the input focus, writes each typed line to a file.
+                    Shell("xdotool search --sync --name '^Typed$' windowfocus --sync")
                     Pause(1.1)
                     balance.Send("ST,+00012.50  g")
-                    Assert.Equal("ST{ENTER}+00012.50{ENTER}{ENTER}g{ENTER}", target.Expect("ST{ENTER}+00012.50{ENTER}{ENTER}g{ENTER}"))
+                    WaitFor(Function() IO.File.Exists("typed.txt") AndAlso IO.File.ReadAllLines("typed.txt").Length >= 4, 10)
+                    xterm.Kill()
+                    Assert.Equal({"ST", "+00012.50", "", "g"}, IO.File.ReadAllLines("typed.txt"))
                 End Using
             End Sub)
     End Sub
