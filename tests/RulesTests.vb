@@ -120,6 +120,8 @@ Public Class RulesTests
                     Pause(0.2)
                     wire.Send("dropped" & vbCrLf)
                     Assert.Equal("kept{ENTER}", Queued(form, wire, "kept"))
+                    ' Nothing is left to type into whichever window has the focus.
+                    form.List1.Items.Clear()
                     form.Timer1.Enabled = True
                     For i As Integer = 1 To 6
                         wire.Send(New String("x"c, 300))
