@@ -1007,6 +1007,7 @@ L0:
         SerialPort1.BaudRate = CInt(Combo_BaudRate.Text)
         SerialPort1.Parity = CType(Combo_Parity.SelectedIndex, Parity)
         SerialPort1.DataBits = CInt(Combo_Length.Text)
+        SerialPort1.StopBits = Choose(Combo_StopBit.SelectedIndex + 1, StopBits.One, StopBits.OnePointFive, StopBits.Two)
         SerialPort1.ReadTimeout = 1000
 
     End Sub
