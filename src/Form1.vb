@@ -1254,7 +1254,7 @@ L0:
             Select Case Strings.Left(txt, 1)
                 ' These characters have special meaning to SendKeys and are sent inside braces.
                 ' Braces are not escaped, so queued items such as "{TAB}" still act as keys.
-                Case "+", "%", "(", ")"
+                Case "+", "%", "(", ")", "^", "~"
                     Str1 = Str1 & ("{" & Strings.Left(txt, 1) & "}")
                 Case Else
                     Str1 = Str1 & Strings.Left(txt, 1)

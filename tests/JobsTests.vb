@@ -77,15 +77,18 @@ Public Class JobsTests
                     Dim form As Form1 = Open(Sub(s)
                                                  s.Port = "COM3"
                                                  s.Comma = 1
+                                                 s.Interval = "0"
                                              End Sub)
                     form.Command1.PerformClick()
                     ' Another program's window, given the input focus, writes each typed line to a file.
                     Shell("xdotool search --sync --name '^Typed$' windowfocus --sync")
                     Pause(1.1)
                     balance.Send("ST,+00012.50  g")
-                    WaitFor(Function() IO.File.Exists("typed.txt") AndAlso IO.File.ReadAllLines("typed.txt").Length >= 4, 10)
+                    ' Characters that SendKeys reads as keys are typed as themselves.
+                    balance.Send("a^b~c")
+                    WaitFor(Function() IO.File.Exists("typed.txt") AndAlso IO.File.ReadAllLines("typed.txt").Length >= 5, 10)
                     xterm.Kill()
-                    Assert.Equal({"ST", "+00012.50", "", "g"}, IO.File.ReadAllLines("typed.txt"))
+                    Assert.Equal({"ST", "+00012.50", "", "g", "a^b~c"}, IO.File.ReadAllLines("typed.txt"))
                 End Using
             End Sub)
     End Sub
