@@ -1053,8 +1053,8 @@ L0:
     End Sub
 
 
-    Private Sub ComboBox1_DropDown(ByVal sender As System.Object, _
-                                   ByVal e As System.EventArgs) Handles Combo_Port.DropDown
+    Private Sub Combo_Port_DropDown(ByVal sender As System.Object, _
+                                    ByVal e As System.EventArgs) Handles Combo_Port.DropDown
 
 
         Dim colItems As Object
@@ -1091,8 +1091,8 @@ L0:
     End Sub
 
 
-    Private Sub ComboBox1_DropDownClosed(ByVal sender As System.Object, _
-                                         ByVal e As System.EventArgs) Handles Combo_Port.DropDownClosed
+    Private Sub Combo_Port_DropDownClosed(ByVal sender As System.Object, _
+                                          ByVal e As System.EventArgs) Handles Combo_Port.DropDownClosed
 
         If Combo_Port.Items.Count = 0 Then Return
 
