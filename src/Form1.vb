@@ -185,11 +185,8 @@ Friend Class Form1
         ByVal eventArgs As System.EventArgs) _
         Handles Command1.Click
 
-        Dim RetVal As Short
-
-
         If Combo_Port.Text = "" Then
-            RetVal = CShort(MsgBox("Can not Open !" & Chr(13) & "Please Check Setting of Com Port !", MsgBoxStyle.Critical))
+            MsgBox("Can not Open !" & Chr(13) & "Please Check Setting of Com Port !", MsgBoxStyle.Critical)
 
 
             Exit Sub
@@ -980,8 +977,7 @@ Friend Class Form1
         Exit Sub
 
 L0:
-        Dim RetVal As Short
-        RetVal = CShort(MsgBox("Can not Open !" & Chr(13) & "Please Check Setting of Com Port !", MsgBoxStyle.Critical))
+        MsgBox("Can not Open !" & Chr(13) & "Please Check Setting of Com Port !", MsgBoxStyle.Critical)
         Me.WindowState = FormWindowState.Normal
     End Sub
 
@@ -1109,11 +1105,7 @@ L0:
     Private Sub TextBox_KeyUp(ByVal sender As System.Object, _
                                 ByVal e As System.Windows.Forms.KeyEventArgs) Handles Text_Set1.KeyUp, Text_Set2.KeyUp
 
-        Dim Num As Short
-        Dim kData As Short
         Dim txtBox As TextBox
-        Num = CShort(e.KeyCode)
-        kData = CShort(e.KeyData \ &H10000)
         txtBox = CType(sender, TextBox)
         If txtBox.Text = "" Then
             txtBox.Text = " "
@@ -1151,15 +1143,13 @@ L0:
         ByVal eventArgs As System.EventArgs) _
         Handles Timer1.Tick
 
-        Dim RetVal As Short
-
         On Error GoTo L0
 
         If ErrorFlag Then
             ErrorFlag = False
             Activate()
             Me.WindowState = FormWindowState.Normal
-            RetVal = CShort(MsgBox("Communication Error !", MsgBoxStyle.Critical))
+            MsgBox("Communication Error !", MsgBoxStyle.Critical)
             Exit Sub
         ElseIf List1.Items.Count <> 0 Then
             ' If more than 1000 keystroke items are pending, the port is closed instead of typing
@@ -1167,7 +1157,7 @@ L0:
             If List1.Items.Count > 1000 Then
                 RsClose()
                 Activate()
-                RetVal = CShort(MsgBox("Data Buffer Overflowed !", MsgBoxStyle.Critical))
+                MsgBox("Data Buffer Overflowed !", MsgBoxStyle.Critical)
                 Me.WindowState = FormWindowState.Normal
                 Exit Sub
             End If
