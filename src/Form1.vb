@@ -220,8 +220,6 @@ Friend Class Form1
         PauseTime = CSng(C_Val(Text2.Text))
 
         RsOpen()
-
-        Exit Sub
     End Sub
 
     'エンドボタンのClickイベント
@@ -239,9 +237,6 @@ Friend Class Form1
             RsClose()
 
         End If
-
-
-        Exit Sub
     End Sub
 
     'ＴＥＳＴボタンのClickイベント
@@ -432,7 +427,6 @@ Friend Class Form1
             End If
 
         End If
-        Exit Sub
 
     End Sub
 
@@ -449,7 +443,6 @@ Friend Class Form1
             If ErrorCount > 5 Then
                 ErrorFlag = True
             End If
-            Exit Sub
         End If
 
 
@@ -1175,7 +1168,6 @@ L0:
 L0:
         Me.WindowState = FormWindowState.Normal
         ' Any failure while typing brings the window back up.
-        Exit Sub
 
     End Sub
 
