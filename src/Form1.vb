@@ -96,7 +96,7 @@ Friend Class Form1
         If Me.WindowState = FormWindowState.Minimized Then
             Me.Text = My.Application.Info.ProductName & " " & Combo_Port.Text
         Else
-            Me.Text = My.Application.Info.ProductName & " Ver." & CStr(My.Application.Info.Version.Major) & "." & CStr(My.Application.Info.Version.Minor) & CStr(My.Application.Info.Version.Build) & My.Application.Info.Description
+            Me.Text = My.Application.Info.ProductName & " Ver." & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & My.Application.Info.Version.Build & My.Application.Info.Description
             Try
                 Form2.Close()
             Catch
@@ -399,7 +399,7 @@ Friend Class Form1
         ' Only one line is ever dropped here: the first one that arrives within 0.5 s (5,000,000
         ' ticks) of RsOpenTime. After that window the condition stays false and FirstDelete no
         ' longer matters.
-        If Not FirstDelete And Now.Ticks < RsOpenTime + CLng(0.5 * 10000000) Then
+        If Not FirstDelete And Now.Ticks < RsOpenTime + CLng(0.5 * TimeSpan.TicksPerSecond) Then
             FirstDelete = True
             Exit Sub
         Else
@@ -413,8 +413,7 @@ Friend Class Form1
 
             If PauseTime > 0 And LineCount >= Combo_Line.SelectedIndex Then
                 While NextTicks < RecvTicks
-                    ' One second is 10,000,000 ticks, so 0.5 s adds 5,000,000.
-                    NextTicks += CLng(PauseTime * 10000000)
+                    NextTicks += CLng(PauseTime * TimeSpan.TicksPerSecond)
                     FlagSend = True
                 End While
             Else
@@ -437,7 +436,7 @@ Friend Class Form1
         Else
 
             ErrorTicks = errorSet.ticks
-            ErrorCount += CShort(1)
+            ErrorCount += 1
             ' Six errors, each less than 1 s after the previous one, set ErrorFlag. Timer3 resets
             ' the count once 1 s passes without an error.
             If ErrorCount > 5 Then
@@ -835,8 +834,8 @@ Friend Class Form1
         fgrb.Text = My.Application.Info.ProductName
         fgrb.Label1.Text = "Baud Rate Scan"
         fgrb.Label2.Text = "Scanning..."
-        fgrb.ProgressBar1.Maximum = CInt(Combo_BaudRate.Items.Count * _
-            Combo_Parity.Items.Count)
+        fgrb.ProgressBar1.Maximum = Combo_BaudRate.Items.Count * _
+            Combo_Parity.Items.Count
         fgrb.Show()
 
         SerialPort1.PortName = Combo_Port.Text
@@ -863,7 +862,7 @@ Friend Class Form1
                     SerialPort1.Open()
                     SerialPort1.DiscardInBuffer()
                 Catch
-                    WriteLine(CStr(Now.Ticks - Tim) / (10 * 1000 * 1000) & " sec")
+                    WriteLine((Now.Ticks - Tim) / TimeSpan.TicksPerSecond & " sec")
                     fgrb.ProgressBar1.Value += 1
                     ' PBM_SETSTATE with PBST_ERROR puts the progress bar in its error state.
                     SendMessage(New HandleRef(fgrb.ProgressBar1, fgrb.ProgressBar1.Handle), _
@@ -918,7 +917,7 @@ Friend Class Form1
                     Combo_Length.SelectedIndex = Len
                     SaveMySettings()
 
-                    WriteLine(CStr(Now.Ticks - Tim) / (10 * 1000 * 1000) & " sec")
+                    WriteLine((Now.Ticks - Tim) / TimeSpan.TicksPerSecond & " sec")
                     fgrb.ProgressBar1.Value = fgrb.ProgressBar1.Maximum
                     fgrb.Button1.Text = "OK"
                     fgrb.Label2.Text = "Settings detected." & Chr(13) & Chr(10) & _
@@ -936,7 +935,7 @@ Friend Class Form1
                 fgrb.ProgressBar1.Value += 1
             Next
         Next
-        WriteLine(CStr(Now.Ticks - Tim) / (10 * 1000 * 1000) & " sec")
+        WriteLine((Now.Ticks - Tim) / TimeSpan.TicksPerSecond & " sec")
         SendMessage(New HandleRef(fgrb.ProgressBar1, fgrb.ProgressBar1.Handle), _
                PBM_SETSTATE, PBST_ERROR, Nothing)
         fgrb.Button1.Text = "OK"
@@ -1075,7 +1074,7 @@ L0:
 
         ' The width grows with the longest device name, with a minimum of 7 characters: a
         ' 20-character name gives (20 + 5) * 10 = 250 pixels.
-        Combo_Port.DropDownWidth = CInt((i + 5) * 10)
+        Combo_Port.DropDownWidth = (i + 5) * 10
 
     End Sub
 
@@ -1127,7 +1126,7 @@ L0:
         Handles Text2.Leave
 
         ' Values below 0.01 become 0, and a PauseTime of 0 turns the interval check off.
-        If C_Val(Text2.Text) < 0.01 Then Text2.Text = CStr(0) Else Text2.Text = CStr(C_Val(Text2.Text))
+        If C_Val(Text2.Text) < 0.01 Then Text2.Text = "0" Else Text2.Text = CStr(C_Val(Text2.Text))
 
     End Sub
 
@@ -1197,7 +1196,7 @@ L0:
         ' ErrorTicks is the time of the last error. The count is cleared 1 s (10,000,000 ticks)
         ' after it.
         If ErrorTicks > 0 Then
-            If Now.Ticks > ErrorTicks + CLng(1 * 10000000) Then
+            If Now.Ticks > ErrorTicks + TimeSpan.TicksPerSecond Then
                 ErrorCount = 0
                 ErrorTicks = 0
             End If
@@ -1256,7 +1255,7 @@ L0:
         Dim v As String = ""
 
         For x = 1 To CShort(Len(T))
-            a = Mid(T, CInt(x), 1)
+            a = Mid(T, x, 1)
 
             ' Both "," and "." are accepted as the decimal mark. Val stops at the first character
             ' it cannot read, so "abc" gives 0.
@@ -1272,9 +1271,8 @@ L0:
           ByVal W As Double)
 
         Dim Tim As Long
-        ' W is in seconds, and 1 s is 1000 * 10000 ticks. The loop pumps messages, so event
-        ' handlers can run while it waits.
-        Tim = CLng(Now.Ticks + W * 1000 * 10000)
+        ' W is in seconds. The loop pumps messages, so event handlers can run while it waits.
+        Tim = CLng(Now.Ticks + W * TimeSpan.TicksPerSecond)
         While Tim > Now.Ticks
             System.Windows.Forms.Application.DoEvents()
         End While
