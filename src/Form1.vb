@@ -829,14 +829,14 @@ Friend Class Form1
 
         Dim sndTxt As String = "Q" & CStr(IIf(Combo_Terminator.SelectedIndex = 1, vbCr, vbCrLf))
 
-        Dim fgrb As New FormProgressBar
-        fgrb.Icon = Me.Icon
-        fgrb.Text = My.Application.Info.ProductName
-        fgrb.Label1.Text = "Baud Rate Scan"
-        fgrb.Label2.Text = "Scanning..."
-        fgrb.ProgressBar1.Maximum = Combo_BaudRate.Items.Count * _
+        Dim progressForm As New FormProgressBar
+        progressForm.Icon = Me.Icon
+        progressForm.Text = My.Application.Info.ProductName
+        progressForm.Label1.Text = "Baud Rate Scan"
+        progressForm.Label2.Text = "Scanning..."
+        progressForm.ProgressBar1.Maximum = Combo_BaudRate.Items.Count * _
             Combo_Parity.Items.Count
-        fgrb.Show()
+        progressForm.Show()
 
         SerialPort1.PortName = Combo_Port.Text
         ' Parity is tried from the last entry back to the first, and within each, baud rates from
@@ -844,9 +844,9 @@ Friend Class Form1
         ' 27 steps at most.
         For Pri As Integer = Combo_Parity.Items.Count - 1 To 0 Step -1  'Parity
             SerialPort1.Parity = CType(Pri, Parity)
-            Dim Len As Integer
-            If Pri <> 0 Then Len = 0 Else Len = 1
-            SerialPort1.DataBits = CInt(Combo_Length.Items.Item(Len))
+            Dim Length As Integer
+            If Pri <> 0 Then Length = 0 Else Length = 1
+            SerialPort1.DataBits = CInt(Combo_Length.Items.Item(Length))
             For Baud As Integer = Combo_BaudRate.Items.Count - 1 To 0 Step -1 'BaudRate
                 SerialPort1.BaudRate = CInt(Combo_BaudRate.Items.Item(Baud))
 
@@ -863,17 +863,17 @@ Friend Class Form1
                     SerialPort1.DiscardInBuffer()
                 Catch
                     WriteLine((Now.Ticks - Tim) / TimeSpan.TicksPerSecond & " sec")
-                    fgrb.ProgressBar1.Value += 1
+                    progressForm.ProgressBar1.Value += 1
                     ' PBM_SETSTATE with PBST_ERROR puts the progress bar in its error state.
-                    SendMessage(New HandleRef(fgrb.ProgressBar1, fgrb.ProgressBar1.Handle), _
+                    SendMessage(New HandleRef(progressForm.ProgressBar1, progressForm.ProgressBar1.Handle), _
                                 PBM_SETSTATE, PBST_ERROR, Nothing)
-                    fgrb.Button1.Text = "OK"
-                    fgrb.Label2.Text = "Could not open COM port." & Chr(13) & _
+                    progressForm.Button1.Text = "OK"
+                    progressForm.Label2.Text = "Could not open COM port." & Chr(13) & _
                         "Please check the COM port settings."
 
-                    Do While fgrb.Visible
+                    Do While progressForm.Visible
                         Application.DoEvents()
-                        If FlagRsScan = False Then fgrb.Close()
+                        If FlagRsScan = False Then progressForm.Close()
                     Loop
                     Exit Sub
                 End Try
@@ -884,21 +884,21 @@ Friend Class Form1
                 ' Received adds lines to ListRsScan because FlagRsScan is set.
                 WaitTimer(WaitSec)
                 ' A closed port, as after RsClose, ends the scan.
-                If SerialPort1.IsOpen = False Then fgrb.Close() : Exit Sub
+                If SerialPort1.IsOpen = False Then progressForm.Close() : Exit Sub
 
                 ' Lines collected during the first wait are discarded; only replies after the
                 ' second and third writes count.
                 ListRsScan.Clear()
                 SerialPort1.Write(sndTxt)
                 WaitTimer(WaitSec)
-                If SerialPort1.IsOpen = False Then fgrb.Close() : Exit Sub
+                If SerialPort1.IsOpen = False Then progressForm.Close() : Exit Sub
                 SerialPort1.Write(sndTxt)
                 WaitTimer(WaitSec)
-                If SerialPort1.IsOpen = False Then fgrb.Close() : Exit Sub
+                If SerialPort1.IsOpen = False Then progressForm.Close() : Exit Sub
 
 
                 WaitTimer(WaitSec)
-                If SerialPort1.IsOpen = False Then fgrb.Close() : Exit Sub
+                If SerialPort1.IsOpen = False Then progressForm.Close() : Exit Sub
 
                 SerialPort1.Close()
 
@@ -914,36 +914,36 @@ Friend Class Form1
 
                     Combo_BaudRate.SelectedIndex = Baud
                     Combo_Parity.SelectedIndex = Pri
-                    Combo_Length.SelectedIndex = Len
+                    Combo_Length.SelectedIndex = Length
                     SaveMySettings()
 
                     WriteLine((Now.Ticks - Tim) / TimeSpan.TicksPerSecond & " sec")
-                    fgrb.ProgressBar1.Value = fgrb.ProgressBar1.Maximum
-                    fgrb.Button1.Text = "OK"
-                    fgrb.Label2.Text = "Settings detected." & Chr(13) & Chr(10) & _
+                    progressForm.ProgressBar1.Value = progressForm.ProgressBar1.Maximum
+                    progressForm.Button1.Text = "OK"
+                    progressForm.Label2.Text = "Settings detected." & Chr(13) & Chr(10) & _
                         Combo_BaudRate.Text & " , " & _
                         Combo_Parity.Text & " , " & _
                         Combo_Length.Text
-                    Do While fgrb.Visible
+                    Do While progressForm.Visible
                         Application.DoEvents()
-                        If FlagRsScan = False Then fgrb.Close()
+                        If FlagRsScan = False Then progressForm.Close()
                     Loop
                     Exit Sub
                 End If
                 ' The scan stops when the progress window is no longer visible.
-                If fgrb.Visible = False Then Exit Sub
-                fgrb.ProgressBar1.Value += 1
+                If progressForm.Visible = False Then Exit Sub
+                progressForm.ProgressBar1.Value += 1
             Next
         Next
         WriteLine((Now.Ticks - Tim) / TimeSpan.TicksPerSecond & " sec")
-        SendMessage(New HandleRef(fgrb.ProgressBar1, fgrb.ProgressBar1.Handle), _
+        SendMessage(New HandleRef(progressForm.ProgressBar1, progressForm.ProgressBar1.Handle), _
                PBM_SETSTATE, PBST_ERROR, Nothing)
-        fgrb.Button1.Text = "OK"
-        fgrb.Label2.Text = "Could not detect settings." & Chr(13) & _
+        progressForm.Button1.Text = "OK"
+        progressForm.Label2.Text = "Could not detect settings." & Chr(13) & _
             "Please check the COM port settings or the cable used."
-        Do While fgrb.Visible
+        Do While progressForm.Visible
             Application.DoEvents()
-            If FlagRsScan = False Then fgrb.Close()
+            If FlagRsScan = False Then progressForm.Close()
         Loop
 
 
@@ -1170,15 +1170,15 @@ L0:
 
     End Sub
 
-    Private B As Short
+    Private Blink As Short
     Private Sub Timer2_Tick( _
      ByVal eventSender As System.Object, _
      ByVal eventArgs As System.EventArgs) _
      Handles Timer2.Tick
         If Me.WindowState = FormWindowState.Minimized Then
             ' While minimized, the icon alternates every 500 ms.
-            B = (B + 1) Mod 2
-            If B = 0 Then
+            Blink = (Blink + 1) Mod 2
+            If Blink = 0 Then
                 Me.Icon = NotifyIcon2.Icon
             Else
                 Me.Icon = NotifyIcon1.Icon
