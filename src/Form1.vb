@@ -33,7 +33,6 @@ Friend Class Form1
     Private RecvDat As String '受信データ
     Private FlagSend As Boolean 'データ送信フラグ
 
-    Private Response As Short
     Private PauseTime As Single 'Text2時間
     Private RecvTicks As Long 'OnRecive受信時刻
     Private NextTicks As Long '秒数の次時刻
